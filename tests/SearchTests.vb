@@ -168,13 +168,19 @@ Public Class SearchTests
                End Sub)
     End Sub
 
+    ''' <summary>Opens the library window and makes a new library file there, in a new folder.</summary>
+    Private Shared Function NewLibrary() As MyLibrary
+        Dim library = MyProject.Forms.MyLibrary
+        library.Show()
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Answering(Sub() library.NewToolStripMenuItem.PerformClick(), Choose(folder), Type("videos.lib"))
+        Return library
+    End Function
+
     <Fact>
     Sub AddSearchedVideosAddsBothShownVideosToTheSelectedAlbum()
         UI.Run(Sub()
-                   Dim library = MyProject.Forms.MyLibrary
-                   library.Show()
-                   Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-                   Answering(Sub() library.NewToolStripMenuItem.PerformClick(), Choose(folder), Type("videos.lib"))
+                   Dim library = NewLibrary()
                    Answering(Sub() library.NewLibraryButton.PerformClick(), Type("Guitar"))
                    Search("guitar").NextButton.PerformClick()
                    library.AddVideoFromLibraryButton.PerformClick()
@@ -187,13 +193,8 @@ Public Class SearchTests
     <Fact>
     Sub AddSearchedVideosWithNoAlbumOrNoSearchShowsItsMessage()
         UI.Run(Sub()
-                   Dim library = MyProject.Forms.MyLibrary
-                   library.Show()
-                   Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-                   Answering(Sub() library.NewToolStripMenuItem.PerformClick(), Choose(folder), Type("videos.lib"))
-                   Search("guitar")
+                   Dim library = NewLibrary()
                    Assert.Equal({"Please create an album to add videos"}, Answering(Sub() library.AddVideoFromLibraryButton.PerformClick()))
-                   MyProject.Forms.ValsaTiaForm = Nothing
                    Answering(Sub() library.NewLibraryButton.PerformClick(), Type("Guitar"))
                    Dim messages = Answering(Sub() library.AddVideoFromLibraryButton.PerformClick())
                    Assert.StartsWith("Please perform video search in ValsaTia", messages.Single())

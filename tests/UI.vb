@@ -68,7 +68,11 @@ Module UI
                End Sub
     End Function
 
-    ''' <summary>Chooses a folder in a folder dialog, or a file in an open file dialog.</summary>
+    ''' <summary>
+    ''' Chooses a folder in a folder dialog, or a file in an open file dialog. Mono's file dialog hangs
+    ''' when Open is pressed while it still draws thumbnails of the images in its folder: the tests'
+    ''' folders hold none.
+    ''' </summary>
     Function Choose(ByVal path As String) As Action(Of Form)
         Return Sub(dialog)
                    Dim owner = dialog.GetType().GetField("owner", Hidden).GetValue(dialog)
