@@ -81,6 +81,7 @@ Public Class MyLibrary
             MyLibrariesListBox.Items.RemoveAt(ind)
             ' Removing at the same index in both keeps the list box and libraries aligned.
             libraries.RemoveAt(ind)
+            VideosInLibraryListBox.Items.Clear()
         Else
             MsgBox("Please select an album from My Albums", MsgBoxStyle.Exclamation)
         End If
@@ -111,7 +112,8 @@ Public Class MyLibrary
                 For n = 0 To szone.videos.Count - 1
                     vidData = szone.videos.Item(n)
                     swer.WriteLine("VideoName=" & vidData.VideoName)
-                    swer.WriteLine("VideoDesc=" & vidData.VideoDesc)
+                    ' a line break would end the description when the file is read back
+                    swer.WriteLine("VideoDesc=" & Replace(Replace(Replace(vidData.VideoDesc, vbCrLf, " "), vbCr, " "), vbLf, " "))
                     swer.WriteLine("VideoEmbeddedTag=" & vidData.VideoEmbeddedTag)
                 Next
             Next
@@ -146,9 +148,11 @@ Public Class MyLibrary
                 directoryPath = newFileDialog.SelectedPath & "\"
                 'displaying in the input box, the result is stored in newFileName variable
                 newFileName = InputBox("Enter the new file name", "New File Name")
+                ' a cancelled or empty name keeps the library that is open
+                If newFileName = Nothing Then
+                    Exit Sub
+                End If
                 currentFileName = ""
-                MyLibrariesListBox.Items.Clear()
-                VideosInLibraryListBox.Items.Clear()
                 'saving the file name with selected directory
                 currentFileName = directoryPath & newFileName
                 sw = New StreamWriter(currentFileName, False)
@@ -161,6 +165,9 @@ Public Class MyLibrary
                 sw.Close()
 
                 MsgBox("New Library File has been created in " & currentFileName, MsgBoxStyle.Information)
+                ' the lists are cleared with libraries, once the file is made, so that they stay aligned
+                MyLibrariesListBox.Items.Clear()
+                VideosInLibraryListBox.Items.Clear()
                 libraries = New ArrayList
                 Text = "Video Library " & currentFileName
                 NewLibraryButton.Enabled = True
@@ -235,10 +242,11 @@ Public Class MyLibrary
         counter = 0
 
         libraries = New ArrayList
+        Dim reader As StreamReader = Nothing
         Try
             Dim sr As IO.FileStream
             sr = New FileStream(filename, FileMode.Open, FileAccess.Read)
-            Dim reader As New StreamReader(sr)
+            reader = New StreamReader(sr)
             reader.BaseStream.Seek(0, SeekOrigin.Begin)
             While reader.Peek > -1
                 ' Each line read goes into the form's caption, so the title shows file text until
@@ -287,6 +295,12 @@ Public Class MyLibrary
 
         Catch exFile As FileNotFoundException
             MsgBox("The video's library file couldn't be located under the folder.", MsgBoxStyle.Exclamation, "Library file not found")
+        Catch ex As Exception
+            MsgBox("The video's library file couldn't be read please check its lines and permissions on " & filename, MsgBoxStyle.Exclamation, "Library file access problem")
+        Finally
+            If reader IsNot Nothing Then
+                reader.Close()
+            End If
         End Try
 
     End Sub

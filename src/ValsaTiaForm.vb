@@ -132,7 +132,7 @@ Public Class ValsaTiaForm
         PreviousButton.Enabled = True
 
         Dim restRequestUrl As String
-        restRequestUrl = prefixUrl + "start=0" + "&query=" + SearchText.Text
+        restRequestUrl = prefixUrl + "start=0" + "&query=" + Uri.EscapeDataString(SearchText.Text)
 
         'then call the rest call and get result in the form of string.
 
@@ -164,6 +164,12 @@ Public Class ValsaTiaForm
 
         restResponse = restResponse.Substring(restResponse.IndexOf("</Video>") + 8)
         If restResponse.Contains("<Video>") = False Then
+            ' the second browser keeps no video of an earlier page or search
+            embedStringForBrowser2 = Nothing
+            browser2VideoDesc = Nothing
+            browser2VideoTitle = Nothing
+            WebBrowser2.DocumentText = ""
+            WebBrowser4.DocumentText = ""
             Return ' no more videos matching the search criteria
         End If
 
@@ -191,10 +197,14 @@ Public Class ValsaTiaForm
     Private Sub NextButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextButton.Click
         nextStartAt = nextStartAt + 2
 
-        Dim restRequestUrl As String = prefixUrl + "start=" & nextStartAt & "&query=" + SearchText.Text
+        Dim restRequestUrl As String = prefixUrl + "start=" & nextStartAt & "&query=" + Uri.EscapeDataString(SearchText.Text)
         'then call the rest call and get result in the form of string.
 
         Dim restResponse = GetPageHTML(restRequestUrl)
+        If restResponse.Contains("<Video>") = False Then
+            nextStartAt = nextStartAt - 2
+            Return ' the page couldn't be retrieved or holds no videos
+        End If
         Dim currentVideoPosition As Integer = GetCurrentVideoPosition(restResponse)
         Dim totalAvailable As Integer = GetTotalAvailable(restResponse)
         If currentVideoPosition >= totalAvailable Then
@@ -214,6 +224,12 @@ Public Class ValsaTiaForm
 
         restResponse = restResponse.Substring(restResponse.IndexOf("</Video>") + 8)
         If restResponse.Contains("<Video>") = False Then
+            ' the second browser keeps no video of an earlier page or search
+            embedStringForBrowser2 = Nothing
+            browser2VideoDesc = Nothing
+            browser2VideoTitle = Nothing
+            WebBrowser2.DocumentText = ""
+            WebBrowser4.DocumentText = ""
             Return ' no more videos matching the search criteria
         End If
 
@@ -233,10 +249,14 @@ Public Class ValsaTiaForm
 
         nextStartAt = nextStartAt - 2
         NextButton.Enabled = True
-        Dim restRequestUrl As String = prefixUrl + "start=" & nextStartAt & "&query=" + SearchText.Text
+        Dim restRequestUrl As String = prefixUrl + "start=" & nextStartAt & "&query=" + Uri.EscapeDataString(SearchText.Text)
         'then call the rest call and get result in the form of string.
 
         Dim restResponse = GetPageHTML(restRequestUrl)
+        If restResponse.Contains("<Video>") = False Then
+            nextStartAt = nextStartAt + 2
+            Return ' the page couldn't be retrieved or holds no videos
+        End If
         '// update label
         VideoNumberingLabel.Text = "Video " + GetCurrentVideoPosition(restResponse) + " of " + GetTotalAvailable(restResponse)
         Dim embedTag As String = GetEmbeddedTag(restResponse)

@@ -12,12 +12,13 @@ Public Class LibraryTests
     Private ReadOnly folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
     Private ReadOnly libraryFile As String = Path.Combine(folder, "videos.lib")
 
-    ''' <summary>Writes the library file above and opens it in the library window.</summary>
-    Private Function OpenLibrary() As MyLibrary
-        File.WriteAllText(libraryFile, LibraryText)
+    ''' <summary>Writes the library file (the one above, unless text is given) and opens it in the library window.</summary>
+    Private Function OpenLibrary(Optional ByVal text As String = LibraryText, Optional ByVal messages As List(Of String) = Nothing) As MyLibrary
+        File.WriteAllText(libraryFile, text)
         Dim library = MyProject.Forms.MyLibrary
         library.Show()
-        Answering(Sub() library.OpenToolStripMenuItem.PerformClick(), Choose(libraryFile))
+        Dim shown = Answering(Sub() library.OpenToolStripMenuItem.PerformClick(), Choose(libraryFile))
+        messages?.AddRange(shown)
         Return library
     End Function
 
@@ -36,6 +37,21 @@ Public Class LibraryTests
                    Assert.Equal("", File.ReadAllText(Path.Combine(folder, "mine.lib")).Trim())
                    Assert.StartsWith("New Library File has been created", messages.Single())
                    Assert.True(library.NewLibraryButton.Enabled AndAlso library.AddVideoFromLibraryButton.Enabled AndAlso library.SaveToolStripMenuItem.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub NewWithTheFileNameCancelledOrTheFileNotMadeKeepsTheOpenLibrary()
+        UI.Run(Sub()
+                   Dim library = OpenLibrary()
+                   Assert.Empty(Answering(Sub() library.NewToolStripMenuItem.PerformClick(), Choose(folder), Type(Nothing)))
+                   Dim messages = Answering(Sub() library.NewToolStripMenuItem.PerformClick(), Choose(Path.Combine(folder, "gone")), Type("mine.lib"))
+                   Assert.StartsWith("Couldn't create the library file", messages.Single())
+                   Assert.Equal("Video Library " & libraryFile, library.Text)
+                   Assert.Equal({"Guitar", "Bread", "Empty"}, Items(library.MyLibrariesListBox))
+                   Assert.Equal({"Open Chords", "Strumming"}, Items(library.VideosInLibraryListBox))
+                   library.MyLibrariesListBox.SelectedIndex = 1
+                   Assert.Equal({"Sourdough"}, Items(library.VideosInLibraryListBox))
                End Sub)
     End Sub
 
@@ -69,6 +85,16 @@ Public Class LibraryTests
                    Assert.Equal({"Open Chords", "Strumming"}, Items(library.VideosInLibraryListBox))
                    Assert.Equal("The first chords", library.VideoDescTextbox.Text)
                    Assert.True(library.RemoveVideoButton.Enabled AndAlso library.SaveToolStripMenuItem.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub OpeningAFileWithAVideoBeforeAnyAlbumShowsItsMessage()
+        UI.Run(Sub()
+                   Dim messages As New List(Of String)
+                   Dim library = OpenLibrary("VideoEmbeddedTag=" & Guitar & vbLf & LibraryText, messages)
+                   Assert.StartsWith("The video's library file couldn't be read", messages.Single())
+                   Assert.Empty(library.MyLibrariesListBox.Items)
                End Sub)
     End Sub
 

@@ -31,8 +31,11 @@ Public Class SearchTests
 
     Private Const Lesson1Tag = "<embed src=""http://xml.dorvilio.com/player/101"" type=""application/x-shockwave-flash"" width="" 425"" height="" 344""></embed>"
 
+    Private ReadOnly proxy As IWebProxy
+
     Public Sub New(ByVal service As SearchService)
-        WebRequest.DefaultWebProxy = service.Proxy
+        proxy = service.Proxy
+        WebRequest.DefaultWebProxy = proxy
     End Sub
 
     ''' <summary>Types the words into Search For on the default ValsaTiaForm, shown, and presses Search.</summary>
@@ -62,12 +65,15 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Sub TwoOrFewerMatchesDisableNextAndPrevious()
+    Sub TwoOrFewerMatchesDisableNextAndPreviousAndLeaveNoVideoOfTheSearchBefore()
         UI.Run(Sub()
                    Dim form = Search("guitar")
                    Search("chords")
                    Assert.Equal({"Video 2 of 2", "Guitar Lesson 1: Open Chords", "Guitar Lesson 3: Barre Chords"}, Shown(form))
                    Assert.False(form.NextButton.Enabled OrElse form.PreviousButton.Enabled)
+                   Search("recital")
+                   Assert.Equal({"Video 2 of 1", "Classical Guitar Recital", Nothing}, Shown(form))
+                   Assert.Null(form.embedStringForBrowser2)
                End Sub)
     End Sub
 
@@ -80,6 +86,8 @@ Public Class SearchTests
                        Assert.StartsWith("No videos matcing the search criteria are found", messages.Single())
                        Assert.Equal({"Video 2 of 2", "Bread Baking at Home", "Sourdough Starter"}, Shown(form))
                    Next
+                   form.NextButton.PerformClick()
+                   Assert.Equal({"Video 2 of 2", "Bread Baking at Home", "Sourdough Starter"}, Shown(form))
                End Sub)
     End Sub
 
@@ -101,8 +109,28 @@ Public Class SearchTests
                    Assert.Equal({"Video 4 of 5", "Guitar Lesson 3: Barre Chords", "Blues Guitar Solo"}, Shown(form))
                    Assert.True(form.NextButton.Enabled)
                    form.NextButton.PerformClick()
-                   Assert.Equal({"Video 6 of 5", "Classical Guitar Recital", "Blues Guitar Solo"}, Shown(form))
+                   Assert.Equal({"Video 6 of 5", "Classical Guitar Recital", Nothing}, Shown(form))
+                   Assert.Null(form.embedStringForBrowser2)
                    Assert.False(form.NextButton.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub NextAndPreviousWithTheServiceUnreachableShowItsMessageAndStayOnThePage()
+        UI.Run(Sub()
+                   Dim form = Search("guitar")
+                   Dim down As New WebProxy("http://127.0.0.1:" & SearchService.FreePort())
+                   WebRequest.DefaultWebProxy = down
+                   Assert.StartsWith("Couldn't retrieve reults", Answering(Sub() form.NextButton.PerformClick()).Single())
+                   Assert.Equal({"Video 2 of 5", "Guitar Lesson 1: Open Chords", "Guitar Lesson 2: Strumming"}, Shown(form))
+                   WebRequest.DefaultWebProxy = proxy
+                   form.NextButton.PerformClick()
+                   WebRequest.DefaultWebProxy = down
+                   Assert.StartsWith("Couldn't retrieve reults", Answering(Sub() form.PreviousButton.PerformClick()).Single())
+                   Assert.Equal({"Video 4 of 5", "Guitar Lesson 3: Barre Chords", "Blues Guitar Solo"}, Shown(form))
+                   WebRequest.DefaultWebProxy = proxy
+                   form.PreviousButton.PerformClick()
+                   Assert.Equal({"Video 2 of 5", "Guitar Lesson 1: Open Chords", "Guitar Lesson 2: Strumming"}, Shown(form))
                End Sub)
     End Sub
 
