@@ -130,6 +130,7 @@ Public Class MyLibrary
     End Sub
 
     Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click
+        Dim openFileName As String = currentFileName
         Try
             'declaring a string variable for the user input
             Dim newFileName As String
@@ -181,6 +182,8 @@ Public Class MyLibrary
             End If
         Catch ex As Exception
             MsgBox("Couldn't create the library file please check permissions on " & currentFileName, MsgBoxStyle.Exclamation, "Library file not found")
+            ' the library that is open is still saved to its own file
+            currentFileName = openFileName
         End Try
     End Sub
 

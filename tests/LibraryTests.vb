@@ -48,6 +48,7 @@ Public Class LibraryTests
                    Dim messages = Answering(Sub() library.NewToolStripMenuItem.PerformClick(), Choose(Path.Combine(folder, "gone")), Type("mine.lib"))
                    Assert.StartsWith("Couldn't create the library file", messages.Single())
                    Assert.Equal("Video Library " & libraryFile, library.Text)
+                   Assert.Equal("Saved the albums into library file " & libraryFile, Answering(Sub() library.SaveToolStripMenuItem.PerformClick()).Single())
                    Assert.Equal({"Guitar", "Bread", "Empty"}, Items(library.MyLibrariesListBox))
                    Assert.Equal({"Open Chords", "Strumming"}, Items(library.VideosInLibraryListBox))
                    library.MyLibrariesListBox.SelectedIndex = 1
