@@ -97,29 +97,29 @@ Public Class MyLibrary
 
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         Dim library As String
-        Dim swer As System.IO.StreamWriter
+        Dim writer As System.IO.StreamWriter
         library = ""
 
         Try
             ' Passing False overwrites the file, so each save rewrites the whole library.
-            swer = New StreamWriter(currentFileName, False)
-            Dim szone As VideoLibStructure
+            writer = New StreamWriter(currentFileName, False)
+            Dim vidLib As VideoLibStructure
             Dim vidData As VideoDataStructure
             For i = 0 To libraries.Count - 1
-                szone = libraries.Item(i)
+                vidLib = libraries.Item(i)
                 ' An album with no videos is still written, as a lone AlbumName line.
-                swer.WriteLine("AlbumName=" & szone.LibraryName)
-                For n = 0 To szone.videos.Count - 1
-                    vidData = szone.videos.Item(n)
-                    swer.WriteLine("VideoName=" & vidData.VideoName)
+                writer.WriteLine("AlbumName=" & vidLib.LibraryName)
+                For n = 0 To vidLib.videos.Count - 1
+                    vidData = vidLib.videos.Item(n)
+                    writer.WriteLine("VideoName=" & vidData.VideoName)
                     ' a line break would end the description when the file is read back
-                    swer.WriteLine("VideoDesc=" & Replace(Replace(Replace(vidData.VideoDesc, vbCrLf, " "), vbCr, " "), vbLf, " "))
-                    swer.WriteLine("VideoEmbeddedTag=" & vidData.VideoEmbeddedTag)
+                    writer.WriteLine("VideoDesc=" & Replace(Replace(Replace(vidData.VideoDesc, vbCrLf, " "), vbCr, " "), vbLf, " "))
+                    writer.WriteLine("VideoEmbeddedTag=" & vidData.VideoEmbeddedTag)
                 Next
             Next
 
-            swer.Flush()
-            swer.Close()
+            writer.Flush()
+            writer.Close()
 
             MsgBox("Saved the albums into library file " & currentFileName, MsgBoxStyle.Information)
 
@@ -201,18 +201,18 @@ Public Class MyLibrary
             ' This must run after LoadMyLibraries, because the loader overwrites Text with every
             ' line it reads.
             Text = "Video Library " & currentFileName
-            Dim vidLibruary As VideoLibStructure
+            Dim vidLib As VideoLibStructure
             Dim vidData As VideoDataStructure
 
             If libraries.Count >= 1 Then
                 For i = 0 To libraries.Count - 1
-                    vidLibruary = libraries.Item(i)
-                    MyLibrariesListBox.Items.Add(vidLibruary.LibraryName)
+                    vidLib = libraries.Item(i)
+                    MyLibrariesListBox.Items.Add(vidLib.LibraryName)
                     ' Only the first album's videos are listed, matching the selection set to 0
                     ' below.
                     If i = 0 Then
-                        For n = 0 To vidLibruary.videos.Count - 1
-                            vidData = vidLibruary.videos.Item(n)
+                        For n = 0 To vidLib.videos.Count - 1
+                            vidData = vidLib.videos.Item(n)
                             VideosInLibraryListBox.Items.Add(vidData.VideoName)
                         Next
                     End If
@@ -247,9 +247,9 @@ Public Class MyLibrary
         libraries = New ArrayList
         Dim reader As StreamReader = Nothing
         Try
-            Dim sr As IO.FileStream
-            sr = New FileStream(filename, FileMode.Open, FileAccess.Read)
-            reader = New StreamReader(sr)
+            Dim stream As IO.FileStream
+            stream = New FileStream(filename, FileMode.Open, FileAccess.Read)
+            reader = New StreamReader(stream)
             reader.BaseStream.Seek(0, SeekOrigin.Begin)
             While reader.Peek > -1
                 ' Each line read goes into the form's caption, so the title shows file text until

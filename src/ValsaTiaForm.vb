@@ -64,11 +64,11 @@ Public Class ValsaTiaForm
     End Sub
 
     Private Function GetPageHTML(ByVal URL As String) As String
-        Dim x As New WebClient
+        Dim client As New WebClient
         Dim strReturn = ""
 
         Try
-            strReturn = New System.Text.UTF8Encoding().GetString(x.DownloadData(URL))
+            strReturn = New System.Text.UTF8Encoding().GetString(client.DownloadData(URL))
         Catch ex As WebException
             MsgBox("Couldn't retrieve reults as an error occurred. " & ex.Message & vbNewLine + " Possible causes a. Dorvilio server is down b. Use of ValsaTia has exceed limit. Please try again later.", MsgBoxStyle.Exclamation)
             Return ""
