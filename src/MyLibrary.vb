@@ -32,9 +32,6 @@ Public Class MyLibrary
     ''' Editing and Save stay disabled until New or Open sets currentFileName, which Save writes to.
     ''' </summary>
     Private Sub MyLibrary_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim desc As String
-        desc = ""
-
         libraries = New ArrayList
 
         SaveToolStripMenuItem.Enabled = False
@@ -96,9 +93,7 @@ Public Class MyLibrary
     End Sub
 
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
-        Dim library As String
         Dim writer As System.IO.StreamWriter
-        library = ""
 
         Try
             ' Passing False overwrites the file, so each save rewrites the whole library.

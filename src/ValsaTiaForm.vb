@@ -191,9 +191,7 @@ Public Class ValsaTiaForm
         MyLibrary.Show()
     End Sub
 
-    Dim newForm As Form
     Dim nextStartAt As Integer = -2
-    Dim restRequestUrl As String
     Private Sub NextButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextButton.Click
         nextStartAt = nextStartAt + 2
 
