@@ -496,8 +496,8 @@ Public Class MyLibrary
 
         Catch ex As Exception
             'setting some default browser size in case of failure
-            currentForm.Width = "500"
-            currentForm.Height = "500"
+            currentForm.Width = 500
+            currentForm.Height = 500
         End Try
 
     End Sub

@@ -58,8 +58,8 @@ Public Class ValsaTiaForm
             currentForm.Width = CDbl(widthString) + 60
             currentForm.Height = CDbl(heightString) + 60
         Catch ex As Exception
-            currentForm.Width = "500"
-            currentForm.Height = "500"
+            currentForm.Width = 500
+            currentForm.Height = 500
         End Try
     End Sub
 
